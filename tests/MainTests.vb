@@ -6,7 +6,9 @@ Imports Xunit
 ' The jobs of the main window, through the shown form, the lmutil stand-in and the cmd stand-in,
 ' which the test command puts on PATH. The registry is read and written through keys that are closed.
 Public Class MainTests
+    Implements IDisposable
     Const BorrowKey As String = "Software\FLEXLM License Manager\Borrow"
+    Const HomeKey As String = "Software\Intelligent Manufacturing Software\IMSpexec\Preferences"
     ReadOnly Borrowed As String
 
     ' Each test gets a HomeDirectory whose flex folder holds lmutil.exe and no borrowed features.
@@ -15,8 +17,15 @@ Public Class MainTests
         Directory.CreateDirectory(Path.Combine(Home, "flex"))
         File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "lmutil.exe"), Path.Combine(Home, "flex", "lmutil.exe"))
         Borrowed = Path.Combine(Home, "flex", "borrowed.txt")
-        Using Key As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\Intelligent Manufacturing Software\IMSpexec\Preferences")
+        Using Key As RegistryKey = Registry.CurrentUser.CreateSubKey(HomeKey)
             Key.SetValue("HomeDirectory", Home + "/")
+        End Using
+    End Sub
+
+    ' Leaves no HomeDirectory behind for the program's own start.
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Using Key As RegistryKey = Registry.CurrentUser.CreateSubKey(HomeKey)
+            Key.DeleteValue("HomeDirectory", False)
         End Using
     End Sub
 
