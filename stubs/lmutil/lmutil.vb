@@ -10,10 +10,7 @@ Module Lmutil
 
     Function Main(ByVal args As String()) As Integer
         Dim Borrowed As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "borrowed.txt")
-        If args.Length = 0 OrElse args(0) <> "lmborrow" Then
-            Console.Error.WriteLine("usage: lmutil lmborrow ...")
-            Return 1
-        ElseIf args.Length = 2 AndAlso args(1) = "-clear" Then
+        If args.Length = 2 AndAlso args(1) = "-clear" Then
             Using Key As RegistryKey = Registry.CurrentUser.CreateSubKey(BorrowKey)
                 Key.DeleteValue("LM_BORROW", False)
             End Using
