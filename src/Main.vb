@@ -159,6 +159,9 @@ Public Class Main
         ' Close I/O streams
         SI.Close()
         SR.Close()
+        ' Wait for cmd to exit and release its process handle
+        PP.WaitForExit()
+        PP.Close()
     End Sub
 
 End Class
