@@ -75,7 +75,6 @@ Public Class Main
         ListCmd = Chr(34) + LMPath + "flex\lmutil.exe" + Chr(34) + " lmborrow -status"
         GETCMD(ListCmd)
         EndIndx = 1
-        BegIndx = 2
         ' InStr is 1-based but Chars and Substring are 0-based. For "IMS FEAT x", InStr gives 1,
         ' so index 4 is "F", the next space is at position 9, and Substring(3, 6) yields " FEAT ".
         ' Each item therefore keeps a space on both sides.
@@ -93,8 +92,6 @@ Public Class Main
             fldlgth = EndIndx - BegIndx
             feature = ComReturn.Substring(BegIndx, fldlgth)
             FeaturesBox.Items.Add(feature)
-            EndIndx = EndIndx
-            BegIndx = EndIndx + 1
             BegIndx = InStr(EndIndx, ComReturn, "IMS ")
         Loop
 
@@ -113,7 +110,6 @@ Public Class Main
         ListCmd = Chr(34) + LMPath + "flex\lmutil.exe" + Chr(34) + " lmborrow -status"
         GETCMD(ListCmd)
         EndIndx = 1
-        BegIndx = 2
         BegIndx = InStr(EndIndx, ComReturn, "IMS ")
         Do While BegIndx > EndIndx
             BegIndx = BegIndx + 3
@@ -128,8 +124,6 @@ Public Class Main
             fldlgth = EndIndx - BegIndx
             feature = ComReturn.Substring(BegIndx, fldlgth)
             FeaturesBox.Items.Add(feature)
-            EndIndx = EndIndx
-            BegIndx = EndIndx + 1
             BegIndx = InStr(EndIndx, ComReturn, "IMS ")
         Loop
 
