@@ -41,7 +41,6 @@ Public Class Main
     Private Sub EarlyReturnButton_Click(sender As System.Object, e As System.EventArgs) Handles EarlyReturnButton.Click
         Dim SelValue As String
         Dim RtnCmd As String
-        Dim count As Integer
         Dim BegIndx As Integer
         Dim EndIndx As Integer
         Dim fldlgth As Integer
@@ -49,7 +48,6 @@ Public Class Main
         Dim ImportFL As String
         Dim FirstChar As Char
         Dim ListCmd As String
-        count = 0
         ImportFL = Environment.GetEnvironmentVariable("IMSDIR_LICENSE_FILE")
         ' IMSDIR_LICENSE_FILE must be set and at least three characters long. A ":" as its third
         ' character keeps it; otherwise LM_LICENSE_FILE is passed to -c.
@@ -65,7 +63,6 @@ Public Class Main
                 RtnCmd = Chr(34) + LMPath + "flex\lmutil.exe" + Chr(34) + " lmborrow -return -c " + ImportFL + " " + SelValue
                 Shell(RtnCmd, AppWinStyle.MinimizedNoFocus, True)
                 FeaturesBox.Items.RemoveAt(FeaturesBox.SelectedIndices.Item(0))
-                count = count + 1
             Loop
         End If
 
