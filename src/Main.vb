@@ -22,7 +22,7 @@ Public Class Main
         BorrowNum = DateObj.Text
         ' LMPath is joined straight to "flex\", so HomeDirectory must end with a backslash. If no
         ' HomeDirectory was found, the path is relative to the working directory.
-        BorrowCmd = Chr(34) + LMPath + "flex\lmutil.exe" + Chr(34) + " lmborrow ims " + BorrowNum
+        BorrowCmd = ControlChars.Quote + LMPath + "flex\lmutil.exe" + ControlChars.Quote + " lmborrow ims " + BorrowNum
         ' Waits at most 1000 ms. If lmutil takes longer, the registry reread below may still show
         ' the old end date.
         Shell(BorrowCmd, AppWinStyle.MaximizedFocus, True, 1000)
@@ -31,7 +31,7 @@ Public Class Main
 
     Private Sub ClearButton_Click(sender As System.Object, e As System.EventArgs) Handles ClearButton.Click
         Dim ClearCmd As String
-        ClearCmd = Chr(34) + LMPath + "flex\lmutil.exe" + Chr(34) + " lmborrow -clear"
+        ClearCmd = ControlChars.Quote + LMPath + "flex\lmutil.exe" + ControlChars.Quote + " lmborrow -clear"
         ' No timeout, so the registry reread runs only after lmutil exits.
         Shell(ClearCmd, AppWinStyle.MinimizedNoFocus, True)
         CurrBorrowLbl.Text = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\FLEXLM License Manager\Borrow", "LM_BORROW", Nothing)
@@ -60,7 +60,7 @@ Public Class Main
             ' indices, so the loop ends when nothing is left selected.
             Do While FeaturesBox.SelectedIndices.Count > 0
                 SelValue = FeaturesBox.Items.Item(FeaturesBox.SelectedIndices.Item(0))
-                RtnCmd = Chr(34) + LMPath + "flex\lmutil.exe" + Chr(34) + " lmborrow -return -c " + ImportFL + " " + SelValue
+                RtnCmd = ControlChars.Quote + LMPath + "flex\lmutil.exe" + ControlChars.Quote + " lmborrow -return -c " + ImportFL + " " + SelValue
                 Shell(RtnCmd, AppWinStyle.MinimizedNoFocus, True)
                 FeaturesBox.Items.RemoveAt(FeaturesBox.SelectedIndices.Item(0))
             Loop
@@ -69,7 +69,7 @@ Public Class Main
         ' Rebuild the list from lmborrow -status instead of trusting the removals above.
         FeaturesBox.Items.Clear()
         ' List what features were retrieved and place them in the features checkbox
-        ListCmd = Chr(34) + LMPath + "flex\lmutil.exe" + Chr(34) + " lmborrow -status"
+        ListCmd = ControlChars.Quote + LMPath + "flex\lmutil.exe" + ControlChars.Quote + " lmborrow -status"
         GETCMD(ListCmd)
         EndIndx = 1
         ' InStr is 1-based but Chars and Substring are 0-based. For "IMS FEAT x", InStr gives 1,
@@ -104,7 +104,7 @@ Public Class Main
 
         FeaturesBox.Items.Clear()
         ' List what features were retrieved and place them in the features checkbox
-        ListCmd = Chr(34) + LMPath + "flex\lmutil.exe" + Chr(34) + " lmborrow -status"
+        ListCmd = ControlChars.Quote + LMPath + "flex\lmutil.exe" + ControlChars.Quote + " lmborrow -status"
         GETCMD(ListCmd)
         EndIndx = 1
         BegIndx = InStr(EndIndx, ComReturn, "IMS ")

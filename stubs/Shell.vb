@@ -4,8 +4,8 @@
 ' the arguments pass unchanged.
 Module MonoShell
     Function Shell(ByVal PathName As String, ByVal Style As AppWinStyle, ByVal Wait As Boolean, Optional ByVal Timeout As Integer = -1) As Integer
-        Dim ProgramEnd As Integer = PathName.IndexOf(Chr(34), 1)
+        Dim ProgramEnd As Integer = PathName.IndexOf(ControlChars.Quote, 1)
         Dim Program As String = IO.Path.GetFullPath(PathName.Substring(1, ProgramEnd - 1).Replace("\", "/"))
-        Return Interaction.Shell(Chr(34) + Program + PathName.Substring(ProgramEnd), Style, Wait, Timeout)
+        Return Interaction.Shell(ControlChars.Quote + Program + PathName.Substring(ProgramEnd), Style, Wait, Timeout)
     End Function
 End Module
