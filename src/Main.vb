@@ -45,22 +45,22 @@ Public Class Main
         Dim EndIndx As Integer
         Dim fldlgth As Integer
         Dim feature As String
-        Dim ImportFL As String
+        Dim LicenseFile As String
         Dim FirstChar As Char
         Dim ListCmd As String
-        ImportFL = Environment.GetEnvironmentVariable("IMSDIR_LICENSE_FILE")
+        LicenseFile = Environment.GetEnvironmentVariable("IMSDIR_LICENSE_FILE")
         ' IMSDIR_LICENSE_FILE must be set and at least three characters long. A ":" as its third
         ' character keeps it; otherwise LM_LICENSE_FILE is passed to -c.
-        If String.Compare(ImportFL.Substring(2, 1), ":") = 0 Then
+        If String.Compare(LicenseFile.Substring(2, 1), ":") = 0 Then
         Else
-            ImportFL = Environment.GetEnvironmentVariable("LM_LICENSE_FILE")
+            LicenseFile = Environment.GetEnvironmentVariable("LM_LICENSE_FILE")
         End If
         If FeaturesBox.SelectedIndices.Count > 0 Then
             ' Always take the first selected index. RemoveAt deselects the item and shifts later
             ' indices, so the loop ends when nothing is left selected.
             Do While FeaturesBox.SelectedIndices.Count > 0
                 SelValue = FeaturesBox.Items.Item(FeaturesBox.SelectedIndices.Item(0))
-                RtnCmd = ControlChars.Quote + LMPath + "flex\lmutil.exe" + ControlChars.Quote + " lmborrow -return -c " + ImportFL + " " + SelValue
+                RtnCmd = ControlChars.Quote + LMPath + "flex\lmutil.exe" + ControlChars.Quote + " lmborrow -return -c " + LicenseFile + " " + SelValue
                 Shell(RtnCmd, AppWinStyle.MinimizedNoFocus, True)
                 FeaturesBox.Items.RemoveAt(FeaturesBox.SelectedIndices.Item(0))
             Loop
